@@ -929,6 +929,11 @@ Public Class AddinModule
 
     End Sub
 
+    ' 7777 kommt vom Taskpane (btnOptions), wenn dort die Sprache gewechselt wurde
+    Private Sub AddinModule_OnSendMessage(ByVal sender As Object, ByVal e As AddinExpress.MSO.ADXSendMessageEventArgs) Handles Me.OnSendMessage
+        If e.Message = 7777 Then SwitchMyLanguage(True)
+    End Sub
+
     Private Sub rsbtnEXPL_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rsbtnEXPL.OnClick, rsbtnINSP.OnClick, rbtnFileAutoEXPL.OnClick, rbtnFileAutoINSP.OnClick
 
         On Error Resume Next

@@ -8,6 +8,7 @@ Public Module GlobalResources
     Private ci As CultureInfo
     Private rm As ResourceManager
     Private LCShort As String = "de"
+    Public LangCode As String = "de-DE"
 
     ''' <summary>
     ''' An empty or missing CurrLang becomes 0 and an empty LangCode becomes "de-DE". Errors are

@@ -76,7 +76,7 @@ Public Class adxFormAutoMove
                                          ByVal e As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
 
-        SetFormOptics(Me, False, Nothing, False)
+        modWinForms.SetFormOptics(Me, False, Nothing, False)
 
         ' Suppresses the check, text and save handlers while the list is filled.
         Startup = True

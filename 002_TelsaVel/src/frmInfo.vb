@@ -8,7 +8,7 @@ Public Class frmInfo
         ' their resource defaults.
         On Error Resume Next
 
-        SetFormOptics(Me, False, Nothing, False)
+        modWinForms.SetFormOptics(Me, False, Nothing, False)
 
         Dim strVersion As String
         Dim strProg As String

@@ -135,7 +135,7 @@ Me.Close()
 End Sub
 
 Private Sub btnShowOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShowOrder.Click
-procShowOrder()
+ShowOrder()
 End Sub
 
 Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click

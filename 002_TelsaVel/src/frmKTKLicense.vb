@@ -344,7 +344,7 @@ Finito:
         Call FillList()
     End Sub
     Private Sub btnOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOrder.Click
-        Call procShowOrder()
+        Call ShowOrder()
     End Sub
     Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDone.Click
         Me.Close()

@@ -12,7 +12,7 @@ Public Class frmMain
         ' Errors are skipped, so Startup is still cleared even if reading a setting fails.
         On Error Resume Next
 
-        Call SetFormOptics(Me, True, Nothing, False)
+        Call modWinForms.SetFormOptics(Me, True, Nothing, False)
 
         Dim strBuf As String = GetSetting("DranoNia", "OlAutoMove", "NoSound", "0")
         cbNoSound.Checked = (strBuf = "1")
