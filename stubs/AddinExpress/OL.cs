@@ -138,7 +138,7 @@ namespace AddinExpress.OL
             BringToFront();
             host.Controls.Add(frame);
             FormClosed += (s, e) => SetVisibleCore(false);
-            Disposed += (s, e) => { frame.Dispose(); if (!host.IsDisposed) host.Visible = host.Controls.OfType<Control>().Any(c => c.Visible); };
+            Disposed += (s, e) => { var f = frame; if (f == null) return; frame = null; f.Controls.Remove(this); f.Dispose(); if (!host.IsDisposed) host.Visible = host.Controls.OfType<Control>().Any(c => c.Visible); };
         }
 
         /// <summary>The header's close button: hides the pane unless a handler sets CloseForm to False.</summary>
