@@ -25,7 +25,7 @@ Public Module modOBVATOSubs
     Public gstrOffBitness As String = ""
     Public gstrProgID As String = ""
     Public gobjApplication As Object = Nothing
-    Public gobjAssy As Assembly = Assembly.GetExecutingAssembly()
+    Public gobjAssy As Object = Nothing
 
     ''' <summary>
     ''' Only the members FontsToCombo reads; Font.ToLogFont fills it, so the layout is sequential.
@@ -202,7 +202,7 @@ Fehler:
     End Function
 
     Public Function GetBuild() As String
-        Return "Build " & gobjAssy.GetName().Version.ToString()
+        Return "Build " & Assembly.GetExecutingAssembly().GetName().Version.ToString()
     End Function
 
     Public Function GetProgID() As String

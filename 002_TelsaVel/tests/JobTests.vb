@@ -114,3 +114,164 @@ Public Class JobTests
     End Sub
 
 End Class
+
+Public Class JobTests2
+
+    <Fact>
+    Public Sub Options_OpensDespiteNoLicence_SavesSoundAndDefaultFolder_EnglishSwitchesRibbon()
+        Using env As New TestEnv
+            env.Start()
+            env.Answer(Of frmKTKLicense)(Sub(f) f.btnDone.PerformClick())
+            env.Answer(Of frmMain)(Sub(f)
+                                       f.cbNoSound.Checked = True
+                                       env.AnswerPick("\\Personal Folders\Drafts")
+                                       TestEnv.ClickLink(f.lblDefFolder)
+                                       f.ucCommOptions.rbEnglish.Checked = True
+                                   End Sub)
+            env.Click("rbtnOptions")
+            Assert.Equal(0, env.Unanswered)
+            Assert.Equal("1", GetSetting("DranoNia", "OlAutoMove", "NoSound", ""))
+            Assert.Equal("\\Personal Folders\Drafts", GetSetting("DranoNia", "OlAutoMove", "DefaultFolder", ""))
+            Assert.Equal("\\Personal Folders\Drafts", gstrDefFolder)
+            Assert.Equal("en-US", GetSetting("DranoNia", "OlAutoMove", "LangCode", ""))
+            Assert.Equal("File automatically", env.Ribbon("rbtnFileAutoEXPL").Caption)
+            Assert.Equal("File automatically", env.Window.Controls.Find("rsbtnEXPL", True).First().Text.Trim())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Info_ShowsEditionBuildHostAndBitness()
+        Using env As New TestEnv
+            env.Start()
+            env.Licensed(0)
+            Dim strTitle As String = ""
+            env.Answer(Of frmInfo)(Sub(f)
+                                       strTitle = f.Text
+                                       f.btnDone.PerformClick()
+                                   End Sub)
+            env.Click("rbtnInfo")
+            Assert.StartsWith("AutoMove/Testversion Build ", strTitle)
+            Assert.Contains("| Outlook 2016/", strTitle)
+            Assert.EndsWith(" Bit", strTitle)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Help_OpensHelpPage()
+        Using env As New TestEnv
+            env.Start()
+            DoProto = True
+            env.Click("rbtnHelp")
+            Assert.Contains("runURL: http://www.publisher.example/hilfe/ol-automove", TestEnv.LogText())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LicenceGate_StopsFilingAtFirstStartDialog()
+        Using env As New TestEnv
+            env.Start()
+            Dim strLicense As String = "", strReg As String = ""
+            env.Answer(Of frmKTKLicense)(Sub(f)
+                                             strLicense = f.lblLicense.Text
+                                             strReg = f.lblReg.Text
+                                             f.btnDone.PerformClick()
+                                         End Sub)
+            env.Selected(env.Mail("Inbox", "a.eml", "Shop <kundenservice@vendor.example>"))
+            env.Click("rbtnFileAutoEXPL")
+            Assert.Equal("Installation", strLicense)
+            Assert.Contains("erste Aufruf", strReg)
+            Assert.True(env.MailIn("Inbox", "a.eml"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LicenceChecker_TimerRuns_MailslotsFailUnderMonoAndLedsShowIt()
+        Using env As New TestEnv
+            Dim chk As New clsLICCheck
+            Assert.Equal(1, chk.Messages.Count)
+            Assert.Equal(UCase(Environment.UserName), chk.Messages(1).strUserName)
+            chk.tmrCheck.Interval = 50
+            chk.LICCheckerStopped = False
+            TestEnv.WaitFor(Function() chk.LEDBlue)
+            chk.LICCheckerStopped = True
+            Assert.True(chk.LEDBlue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Newsletter_InvalidAddressIsRefused_ValidOneIsSent()
+        Using env As New TestEnv
+            Dim frm As New Form
+            Dim uc As New ucNewsletterAbo
+            frm.Controls.Add(uc)
+            frm.Show()
+            Assert.Contains("Outlook", uc.lblWeekly.Text)
+            Dim lstBoxes As New List(Of String)
+            env.AnswerWhere(Function(f) f.GetType().Name.Contains("MessageBox"), Sub(f)
+                                                                                      lstBoxes.Add(f.Text)
+                                                                                      f.Close()
+                                                                                  End Sub)
+            uc.txtEMailWeekly.Text = "kein-name"
+            uc.btnWeeklyOrder.PerformClick()
+            Assert.Single(lstBoxes)
+            uc.txtEMailWeekly.Text = "leser@example.com"
+            uc.btnWeeklyOrder.PerformClick()
+            Assert.Single(lstBoxes)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MessageAndInputBoxes_ReturnClickedButtonOrText()
+        Using env As New TestEnv
+            env.AnswerBox(2)
+            Assert.Equal(2, MsgBoxEx("Frage?", {"Eins", "Zwei", "Drei"}, eIcons.vbQuestion, 1, 3))
+            env.Answer(Of frmMsgBoxEx)(Sub(f) CType(f.CancelButton, Button).PerformClick())
+            Assert.Equal(3, MsgBoxEx("Frage?", {"Eins", "Zwei", "Drei"}, eIcons.vbQuestion, 1, 3))
+            Assert.Equal(2, MsgBoxEx("Zeit", {"Eins", "Zwei"}, eIcons.vbInfo, 2, 0, TimeOutSeconds:=1))
+            env.Answer(Of frmMsgBoxEx)(Sub(f)
+                                           f.cbDontShow.Checked = True
+                                           CType(f.Controls("btn1"), Button).PerformClick()
+                                       End Sub)
+            Assert.Equal(257, MsgBoxEx("Box", {"OK"}, eIcons.vbInfo, 0, 0, True, "", "", "Nicht mehr zeigen"))
+            env.AnswerBox(1)
+            Assert.True(MsgBoxJN("Ja?"))
+            env.AnswerInput("Eingabe")
+            Assert.Equal("Eingabe", InpBoxEx("Text:"))
+            env.Answer(Of frmInpBoxEx)(Sub(f) f.btnCancel.PerformClick())
+            Assert.Equal("", InpBoxEx("Text:", "Titel", "Vorgabe"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Log_WritesWithDoProto_ErrorLinesAlways_DelClears()
+        Using env As New TestEnv
+            DoProto = True
+            WriteLOG("eins")
+            Assert.Contains(" - eins", TestEnv.LogText())
+            DoProto = False
+            WriteLOG("zwei")
+            WriteLOG("! drei")
+            Dim strLog As String = TestEnv.LogText()
+            Assert.DoesNotContain("zwei", strLog)
+            Assert.Contains(" - ! drei", strLog)
+            DoProto = True
+            WriteLOG("del")
+            Assert.Equal("", TestEnv.LogText())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Session_LogOnOpensStore_LogOffOnlyForOwnSessions()
+        Using env As New TestEnv
+            Dim objSession As Redemption.RDOSession = OutlookUtilities.LogOnSession(Nothing, Nothing, True, False)
+            Assert.Equal("\\Personal Folders\Inbox", CType(objSession.GetDefaultFolder(Redemption.rdoDefaultFolders.olFolderInbox), Redemption.RDOFolder2).FolderPath)
+            Assert.True(OutlookUtilities.LogOffSession(objSession))
+            Assert.Null(objSession)
+            Dim objShared As Redemption.RDOSession = OutlookUtilities.LogOnSession()
+            Assert.False(OutlookUtilities.LogOffSession(objShared))
+            Assert.Null(objShared)
+        End Using
+    End Sub
+
+End Class

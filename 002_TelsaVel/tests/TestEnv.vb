@@ -92,6 +92,21 @@ Public Class TestEnv
         answerTimer.Start()
     End Sub
 
+    Public Sub AnswerWhere(pick As Func(Of Form, Boolean), act As Action(Of Form))
+        answers.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(pick, act))
+        answerTimer.Start()
+    End Sub
+
+    Public Shared Sub ClickLink(lbl As LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lbl, {New LinkLabelLinkClickedEventArgs(lbl.Links(0))})
+    End Sub
+
+    Public Shared Function LogText() As String
+        CloseLOG()
+        Dim strFile As String = AppDataPath() & LOGFile
+        Return If(File.Exists(strFile), File.ReadAllText(strFile), "")
+    End Function
+
     Public Sub AnswerBox(intButton As Integer, Optional seen As List(Of String) = Nothing)
         Answer(Of frmMsgBoxEx)(Sub(f)
                                    If seen IsNot Nothing Then seen.Add(f.lblPrompt.Text)
@@ -132,7 +147,8 @@ Public Class TestEnv
         If answers.Count = 0 Then answerTimer.Stop() : Return
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If f.Visible AndAlso answers.Peek().Key(f) Then
-                answers.Dequeue().Value.Invoke(f)
+                ' Posted, so that a dialog opened by the action does not block this timer
+                f.BeginInvoke(answers.Dequeue().Value, f)
                 Return
             End If
         Next
