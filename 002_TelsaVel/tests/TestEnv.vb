@@ -24,7 +24,7 @@ Public Class TestEnv
         Catch
         End Try
         cntRecs = 0 : arrRecs = Nothing : gstrDefFolder = "<Ordner wählen>"
-        CurrLang = 0 : LangCode = "de-DE" : DoProto = False : NoSound = True
+        CurrLang = 0 : LangCode = "de-DE" : DoProto = False : NoSound = True : NoTimerCheck = False : NoTimerSend = False
         CurrTP = Nothing : ShowTP = False : NewDefAdded = False : gobjRDO = Nothing
         LICInfos = New modLicense.stLICInfos With {.intLicType = -1} : SetLICFlags()
         GetTitleText()
