@@ -28,6 +28,7 @@ Public Class TestEnv
         CurrTP = Nothing : ShowTP = False : NewDefAdded = False : gobjRDO = Nothing
         LICInfos = New modLicense.stLICInfos With {.intLicType = -1} : SetLICFlags()
         GetTitleText()
+        CloseLOG()
         AddHandler answerTimer.Tick, AddressOf AnswerTick
     End Sub
 

@@ -104,7 +104,7 @@ namespace AddinExpress.OL
         public class ADXCloseButtonClickEventArgs : EventArgs { public bool CloseForm { get; set; } = true; }
 
         private Panel frame;
-        private bool shown, showing, vetoed;
+        private bool shown, showing, vetoed, layoutResumed;
 
         public ADXOlForm() { TopLevel = false; FormBorderStyle = FormBorderStyle.None; }
 
@@ -132,6 +132,9 @@ namespace AddinExpress.OL
                 close.Click += (s, e) => CloseButtonClicked();
                 header.Controls.Add(close);
             }
+            // No layout until first shown: the pane region's size is known only then, and the
+            // anchored controls would be squeezed by the small hidden frame.
+            SuspendLayout();
             base.Dock = DockStyle.Fill;
             frame.Controls.Add(this);
             frame.Controls.Add(header);
@@ -162,6 +165,7 @@ namespace AddinExpress.OL
                 shown = true;
                 frame.Visible = true;
                 frame.Parent.Visible = true;
+                if (!layoutResumed) { layoutResumed = true; ResumeLayout(true); }
             }
             else if (!value)
             {
