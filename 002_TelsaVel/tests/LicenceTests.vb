@@ -30,6 +30,38 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
+    Public Sub LicenceDialog_FirstStartFlagSwitchesLanguage()
+        Using env As New TestEnv
+            Dim strBefore As String = "", strAfter As String = ""
+            env.Answer(Of frmKTKLicense)(Sub(f)
+                                             strBefore = f.btnDone.Text
+                                             Assert.True(f.imgFlag_1.Visible)
+                                             GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.imgFlag_1, {EventArgs.Empty})
+                                             strAfter = f.btnDone.Text & "|" & f.lblRegTXT.Text
+                                             f.btnDone.PerformClick()
+                                         End Sub)
+            ShowLICDialog(Nothing, False)
+            Assert.Equal("Abbrechen", strBefore)
+            Assert.Equal("Cancel|Notes on further steps:", strAfter)
+            Assert.Equal("1", GetSetting("DranoNia", "OlAutoMove", "CurrLang", ""))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KryptonInfoDialog_ShowsTextsPerLanguage()
+        Using env As New TestEnv
+            For Each c In {(0, "Weitere Outlook-Tools "), (1, "Programing & Documentation")}
+                CurrLang = c.Item1
+                Using f As New frmKTKInfo
+                    f.Show()
+                    Assert.StartsWith(c.Item2, If(c.Item1 = 0, f.lblTools.Text, f.lblProg.Text))
+                    f.Close()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CheckLicenses_BlocksWithoutLicence_ExpiredTrial_TooFewLicences()
         Using env As New TestEnv
             For Each c In {(-1, 0, False, True), (0, 0, False, True), (0, 3, False, False), (1, 0, False, False), (1, 0, True, True)}

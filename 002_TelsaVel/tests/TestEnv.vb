@@ -30,6 +30,7 @@ Public Class TestEnv
         GetTitleText()
         CloseLOG()
         AddHandler answerTimer.Tick, AddressOf AnswerTick
+        answerTimer.Start()
     End Sub
 
     ''' <summary>Host and add-in as the user starts them; waits for the licence checker's background start.</summary>
@@ -90,12 +91,10 @@ Public Class TestEnv
     ''' <summary>Queues an answer: when a visible form matches, the action runs on it (dialogs are answered in order).</summary>
     Public Sub Answer(Of T As Form)(act As Action(Of T))
         answers.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T))))
-        answerTimer.Start()
     End Sub
 
     Public Sub AnswerWhere(pick As Func(Of Form, Boolean), act As Action(Of Form))
         answers.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(pick, act))
-        answerTimer.Start()
     End Sub
 
     Public Shared Sub ClickLink(lbl As LinkLabel)
@@ -144,14 +143,18 @@ Public Class TestEnv
         End Get
     End Property
 
+    Private ReadOnly unexpected As New Dictionary(Of Form, Date)
+
+    ''' <summary>Answers queued dialogs; a modal dialog nobody answers is closed after 5 s, so a broken job fails instead of hanging.</summary>
     Private Sub AnswerTick(sender As Object, e As EventArgs)
-        If answers.Count = 0 Then answerTimer.Stop() : Return
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If f.Visible AndAlso answers.Peek().Key(f) Then
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToArray()
+            If answers.Count > 0 AndAlso answers.Peek().Key(f) Then
                 ' Posted, so that a dialog opened by the action does not block this timer
                 f.BeginInvoke(answers.Dequeue().Value, f)
                 Return
             End If
+            If f.Modal AndAlso Not unexpected.ContainsKey(f) Then unexpected(f) = Now
+            If f.Modal AndAlso (Now - unexpected(f)).TotalSeconds > 5 Then f.Close()
         Next
     End Sub
 
