@@ -176,6 +176,7 @@ Public Class TestEnv
         Application.DoEvents()
         ResetLICChecker()
         Try
+            DeleteSetting("DranoNia")
             Directory.Delete(Root, True)
         Catch
         End Try
