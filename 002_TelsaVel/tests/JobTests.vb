@@ -147,9 +147,12 @@ Public Class JobTests2
             Dim strTitle As String = ""
             env.Answer(Of frmInfo)(Sub(f)
                                        strTitle = f.Text
+                                       env.AnswerBox(1)
+                                       TestEnv.ClickLink(f.llServiceMail)
                                        f.btnDone.PerformClick()
                                    End Sub)
             env.Click("rbtnInfo")
+            Assert.Equal("kundenservice@publisher.example", Clipboard.GetText())
             Assert.StartsWith("AutoMove/Testversion Build ", strTitle)
             Assert.Contains("| Outlook 2016/", strTitle)
             Assert.EndsWith(" Bit", strTitle)
