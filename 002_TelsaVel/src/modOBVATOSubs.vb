@@ -33,8 +33,6 @@ Public Module modOBVATOSubs
     <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)>
     Public Class LOGFONT
         Public Enum FontCharSet As Byte
-            ANSI_CHARSET = 0
-            DEFAULT_CHARSET = 1
             SYMBOL_CHARSET = 2
         End Enum
         Public lfHeight As Integer

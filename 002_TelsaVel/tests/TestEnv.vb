@@ -90,7 +90,7 @@ Public Class TestEnv
 
     ''' <summary>Queues an answer: when a visible form matches, the action runs on it (dialogs are answered in order).</summary>
     Public Sub Answer(Of T As Form)(act As Action(Of T))
-        answers.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T))))
+        AnswerWhere(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
     End Sub
 
     Public Sub AnswerWhere(pick As Func(Of Form, Boolean), act As Action(Of Form))

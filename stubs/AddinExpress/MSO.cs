@@ -131,7 +131,7 @@ namespace AddinExpress.MSO
     public class ADXRibbonMenuSeparator : ADXRibbonComponent { public ADXRibbonMenuSeparator(IContainer container) : base(container) { } }
 
     // Command bars (toolbars of Outlook versions without ribbon). The host shows the ribbon, so these
-    // only hold their settings; a button's Click can still be raised.
+    // only hold their settings.
     public class ADXCommandBar : Component
     {
         public ADXCommandBar(IContainer container) { container?.Add(this); }
@@ -178,8 +178,6 @@ namespace AddinExpress.MSO
         public Color ImageTransparentColor { get; set; }
         public ADXMsoButtonStyle Style { get; set; }
         public event ADXClickHandler Click;
-        /// <summary>Raises Click with the button as sender.</summary>
-        public void RaiseClick() { Click?.Invoke(this); }
     }
 
     public class ADXCommandBarPopup : ADXCommandBarControl

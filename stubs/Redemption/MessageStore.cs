@@ -40,7 +40,12 @@ namespace Interop.Redemption.OnDisk
     public class Session : RDOSession
     {
         public const string DefaultStoreName = "Personal Folders";
-        private static readonly string[] DefaultFolders = { "Inbox", "Outbox", "Drafts", "Sent Items", "Deleted Items" };
+        private static readonly Dictionary<rdoDefaultFolders, string> DefaultFolders = new Dictionary<rdoDefaultFolders, string>
+        {
+            { rdoDefaultFolders.olFolderInbox, "Inbox" }, { rdoDefaultFolders.olFolderOutbox, "Outbox" },
+            { rdoDefaultFolders.olFolderDrafts, "Drafts" }, { rdoDefaultFolders.olFolderSentMail, "Sent Items" },
+            { rdoDefaultFolders.olFolderDeletedItems, "Deleted Items" }
+        };
         private string root;
 
         public bool LoggedOn { get; private set; }
@@ -59,7 +64,7 @@ namespace Interop.Redemption.OnDisk
         public void Logon(object ProfileName, object Password, object ShowDialog, object NewSession, object ParentWndHandle, object NoMailbox)
         {
             root = Path.GetFullPath(RedemptionLoader.StoreRoot);
-            foreach (var name in DefaultFolders) Directory.CreateDirectory(Path.Combine(root, DefaultStoreName, name));
+            foreach (var name in DefaultFolders.Values) Directory.CreateDirectory(Path.Combine(root, DefaultStoreName, name));
             LoggedOn = true;
         }
 
@@ -67,15 +72,9 @@ namespace Interop.Redemption.OnDisk
 
         public RDOFolder GetDefaultFolder(rdoDefaultFolders FolderType)
         {
-            switch (FolderType)
-            {
-                case rdoDefaultFolders.olFolderInbox: return OpenFolder(DefaultStoreName, DefaultFolders[0]);
-                case rdoDefaultFolders.olFolderOutbox: return OpenFolder(DefaultStoreName, DefaultFolders[1]);
-                case rdoDefaultFolders.olFolderDrafts: return OpenFolder(DefaultStoreName, DefaultFolders[2]);
-                case rdoDefaultFolders.olFolderSentMail: return OpenFolder(DefaultStoreName, DefaultFolders[3]);
-                case rdoDefaultFolders.olFolderDeletedItems: return OpenFolder(DefaultStoreName, DefaultFolders[4]);
-                default: throw Errors.NotFound("Default folder " + FolderType);
-            }
+            string name;
+            if (!DefaultFolders.TryGetValue(FolderType, out name)) throw Errors.NotFound("Default folder " + FolderType);
+            return OpenFolder(DefaultStoreName, name);
         }
 
         public RDOStores Stores { get { return new Stores(Root); } }

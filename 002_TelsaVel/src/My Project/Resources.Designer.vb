@@ -7,7 +7,6 @@ Namespace My.Resources
     Friend Module Resources
 
         Private resourceMan As Global.System.Resources.ResourceManager
-        Private resourceCulture As Global.System.Globalization.CultureInfo
 
         Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
@@ -16,18 +15,6 @@ Namespace My.Resources
                 End If
                 Return resourceMan
             End Get
-        End Property
-
-        ''' <summary>
-        ''' Nothing: Suche mit der CurrentUICulture des Threads.
-        ''' </summary>
-        Friend Property Culture() As Global.System.Globalization.CultureInfo
-            Get
-                Return resourceCulture
-            End Get
-            Set(ByVal value As Global.System.Globalization.CultureInfo)
-                resourceCulture = value
-            End Set
         End Property
 
     End Module
