@@ -830,7 +830,7 @@ Public Class AddinModule
         Dim temp As String = sender.ControlTag
         temp = Right(temp, 4)
 
-        ProcessMails(temp, "AddDef")
+        Dim blnFiled As Boolean = ProcessMails(temp, "AddDef")
 
         If NewDefAdded Then
             If Not IsNothing(adxTPAutoMove.GetCurrentForm()) Then
@@ -838,9 +838,8 @@ Public Class AddinModule
             End If
         End If
 
-        ' Unlike the filing handlers, this one closes the inspector whatever ProcessMails
-        ' returns.
-        If temp = "INSP" Then
+        ' As in the filing handlers, the inspector is closed only when ProcessMails returns True.
+        If temp = "INSP" And blnFiled Then
 
             gobjOutlook.ActiveInspector.Close(Outlook.OlInspectorClose.olSave)
 

@@ -57,7 +57,9 @@ Friend Module OutlookUtilities
             If currentSession Is Nothing Then Return True
             ' A session not started here as a new session is not logged off and gives False, so a
             ' shared session stays open.
-            If Not m_sessions.Contains(currentSession) Then Return False
+            SyncLock (m_lock)
+                If Not m_sessions.Contains(currentSession) Then Return False
+            End SyncLock
 
             currentSession.Logoff()
 

@@ -455,7 +455,7 @@ Public Class adxFormAutoMove
                     bFound = True
                     ItemIdx = Ix - 1
                 End If
-                strDef = lblFolder.Text
+                strDef = MyTrim(.strFolderName)
                 If strDef = "" Or strDef.StartsWith("<") Then
                     bFound = True
                     ItemIdx = Ix - 1
@@ -487,8 +487,8 @@ Public Class adxFormAutoMove
 
         On Error Resume Next
 
-        ' Flags records whose description or sender is empty or starts with "<". If several match,
-        ' the last one found is selected.
+        ' Flags records whose description, sender or folder is empty or starts with "<". If several
+        ' match, the last one found is selected.
         For Ix = 1 To cntRecs
             With arrRecs(Ix)
                 strDef = MyTrim(.strDescr)
@@ -501,8 +501,7 @@ Public Class adxFormAutoMove
                     bFound = True
                     ItemIdx = Ix - 1
                 End If
-                ' The folder test reads the label, which shows only the selected record.
-                strDef = lblFolder.Text
+                strDef = MyTrim(.strFolderName)
                 If strDef = "" Or strDef.StartsWith("<") Then
                     bFound = True
                     ItemIdx = Ix - 1

@@ -63,6 +63,7 @@ Public Class frmMain
 
     Private Sub lblDefFolder_LinkClicked(sender As Object, e As EventArgs) Handles lblDefFolder.LinkClicked
         Dim objFolder As RDOFolder2 = Nothing
+        Dim objStartFolder As RDOFolder2 = Nothing
         Dim strBuf As String
         Dim intRetVal As Integer
         ' Errors are skipped here and inspected through Err.Number after the picker.
@@ -73,9 +74,11 @@ Public Class frmMain
         ' "<" is the placeholder, so there is no start folder.
         If Not strBuf.StartsWith("<") Then
             'Startvorgabe auf aktuellen Ordner setzen
-            objFolder = gobjRDO.GetFolderFromPath(strBuf)
+            objStartFolder = gobjRDO.GetFolderFromPath(strBuf)
         End If
-        objFolder = gobjRDO.PickFolder(objFolder, "Standardordner für Ablage wählen:")
+        ' A stored folder that no longer exists fails the lookup; that error is not the picker's.
+        Err.Clear()
+        objFolder = gobjRDO.PickFolder(objStartFolder, "Standardordner für Ablage wählen:")
         ' True converts to -1, so this is zero only when no error was raised and the picker
         ' returned a folder; a cancelled picker gives Nothing and is skipped.
         If (Err.Number Or objFolder Is Nothing) = 0 Then
@@ -118,6 +121,7 @@ Public Class frmMain
             System.Runtime.InteropServices.Marshal.ReleaseComObject(objFolder)
             objFolder = Nothing
         End If
+        If objStartFolder IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objStartFolder)
 
         Call DoEvents()
 

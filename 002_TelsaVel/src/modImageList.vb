@@ -77,6 +77,7 @@ Public Module modImageList
             Dim picOI As Image
             picOI = il.Images(strFile)
             picOI.Save(strPath & ".png", Imaging.ImageFormat.Png)
+            picOI.Dispose()
         Next
         modOBVATOSubs.runURL(PicsDir, ProcessWindowStyle.Normal, False)
 

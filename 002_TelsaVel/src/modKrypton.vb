@@ -234,12 +234,14 @@ skipDropDowns:
 
                     'ContextMenuStrip übersetzen
                     'http://stackoverflow.com/questions/2293229/getting-the-controls-of-a-contextmenustrip
-                    For Each c In root.ContextMenuStrip.Items
-                        s = crm.GetString(c.Name & ".Text", ci)
-                        If s <> "" Then
-                            c.Text = s
-                        End If
-                    Next c
+                    If root.ContextMenuStrip IsNot Nothing Then
+                        For Each c In root.ContextMenuStrip.Items
+                            s = crm.GetString(c.Name & ".Text", ci)
+                            If s <> "" Then
+                                c.Text = s
+                            End If
+                        Next c
+                    End If
                 ElseIf TypeOf root Is KryptonHeaderGroup Then
                     s = crm.GetString(strName & ".ValuesPrimary.Heading", ci)
                     If s <> "" Then
@@ -290,8 +292,8 @@ skipDropDowns:
                     For i = 0 To root.Groups.Count - 1
                         ' Groups use the same Name.Groups, Name.Groups1 … pattern. Only the Header
                         ' of the stored group is copied.
-                        If i = 0 Then strName = root.Name & ".Groups" Else strName = root.Name & ".Groups" & CStr(i)
-                        lvg = crm.GetObject(strName, ci)
+                        If i = 0 Then s = root.Name & ".Groups" Else s = root.Name & ".Groups" & CStr(i)
+                        lvg = crm.GetObject(s, ci)
                         If lvg IsNot Nothing Then
                             root.Groups(i).Header = lvg.Header
                         End If
@@ -640,6 +642,7 @@ skipDropDowns:
                     ' The 8 pt font is built only to read the charset through LOGFONT.
                     obj = New Font(objFontFamily.Name, 8, FontStyle.Regular)
                     obj.ToLogFont(lf)
+                    obj.Dispose()
                     ' lfCharSet 2 is SYMBOL_CHARSET; the empty branches skip fonts. With both
                     ' flags False nothing is added.
                     If blnSymFonts = False And lf.lfCharSet = 2 Then
@@ -650,6 +653,7 @@ skipDropDowns:
                 End If
             Next objFontFamily
         End With
+        fc.Dispose()
     End Sub
 
     'Füllt Combo mit allen installierten Druckern

@@ -236,7 +236,7 @@ Public Module modMsgBoxExInpBoxEx
       End If
 
       sTmp = GetSetting(AppName:="DranoNia", Section:="OlAutoMove", Key:="MsgSounds", Default:="0")
-      If sTmp = "1" Or NetworkUserName() = "jdoe" Then
+      If sTmp = "1" Then
         sTmp = GetSetting(AppName:="DranoNia", Section:="OlAutoMove", Key:="InstallPath", Default:="")
         If sTmp <> "" Then
           ' Info and Question play Boing.wav and all other icons play Oops.wav. If the file is

@@ -297,20 +297,26 @@ gleich:
                                 If objFolder Is Nothing Then GoTo nextmail
                         End Select
                     End If
+                    Err.Clear()
                     objRDOMail.Move(objFolder)
+                    If Err.Number Then GoTo nextmail
                     If NoSound = False Then PlayWave("SystemAsterisk", 1, False)
                     ProcessMails = True
                 Case "Manu"
                     objFolder = GetFilingFolder(String.Format(My.Resources.AddInResources.ChoosefilingFolder))
                     If objFolder Is Nothing Then GoTo nextmail
+                    Err.Clear()
                     objRDOMail.Move(objFolder)
+                    If Err.Number Then GoTo nextmail
                     If NoSound = False Then PlayWave("SystemAsterisk", 1, False)
                 Case "AddDef"
                     objFolder = AddDef(objRDOMail)
                     If objFolder Is Nothing Then GoTo nextmail
 
                     If MsgBoxJN(String.Format(My.Resources.AddInResources.AskFileMailNow, objRDOMail.Subject), eIcons.vbQuestion, "") Then
+                        Err.Clear()
                         objRDOMail.Move(objFolder)
+                        If Err.Number Then GoTo nextmail
                         If NoSound = False Then PlayWave("SystemAsterisk", 1, False)
                         ProcessMails = True
                     End If

@@ -125,7 +125,7 @@ Public Module modWinForms
             ' ComboBox qualifies but a derived combo box that does not redeclare Items keeps its
             ' entries untranslated.
             If ctl.GetType.GetProperty("Items", Reflection.BindingFlags.DeclaredOnly Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public) IsNot Nothing Then
-                For i = 0 To ctl.Items.Count()
+                For i = 0 To ctl.Items.Count() - 1
                     ' Item keys use the same pattern: index 0 reads "<Name>.Items", index 3 reads
                     ' "<Name>.Items3".
                     strTmp = crm.GetString(ctl.Name & ".Items" & (If(i = 0, "", i.ToString)), CurrLang)
@@ -482,8 +482,10 @@ Public Module modWinForms
                         ' Symbol fonts are kept only with blnSymFonts, all others only with
                         ' blnNormFonts; with both False the list stays empty.
                         If blnSymFonts = False And lf.lfCharSet = LOGFONT.FontCharSet.SYMBOL_CHARSET Then
+                            f.Dispose()
                             Continue For
                         ElseIf blnNormFonts = False And lf.lfCharSet <> LOGFONT.FontCharSet.SYMBOL_CHARSET Then
+                            f.Dispose()
                             Continue For
                         Else
                             lf = Nothing
@@ -496,6 +498,8 @@ Public Module modWinForms
             End With
         Catch ex As Exception
             Debug.Print(ex.Message)
+        Finally
+            ifc.Dispose()
         End Try
     End Sub
 

@@ -121,6 +121,7 @@ Public Class JobTests2
     Public Sub Options_OpensDespiteNoLicence_SavesSoundAndDefaultFolder_EnglishSwitchesRibbon()
         Using env As New TestEnv
             env.Start()
+            SaveSetting("DranoNia", "OlAutoMove", "DefaultFolder", "\\Personal Folders\Weg")
             env.Answer(Of frmKTKLicense)(Sub(f) f.btnDone.PerformClick())
             env.Answer(Of frmMain)(Sub(f)
                                        f.cbNoSound.Checked = True

@@ -150,6 +150,17 @@ Public Class RuleTests
             pane.btnDone.PerformClick()
             Assert.False(pane.Visible)
             Assert.Null(CurrTP)
+            ' A rule without a folder is found though another rule is selected
+            TestEnv.Rule("Zweite", "z@b.example", "")
+            env.Click("rbtnEditDefs")
+            pane = CurrTP
+            env.AnswerBox(1, seen)
+            pane.btnDone.PerformClick()
+            env.AnswerBox(1, seen)
+            pane.CloseButtonClicked()
+            Assert.Equal(5, seen.Count)
+            Assert.True(pane.Visible)
+            Assert.Equal("Zweite", pane.lvDefs.SelectedItems(0).Text)
         End Using
     End Sub
 
