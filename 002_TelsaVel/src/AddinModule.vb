@@ -417,8 +417,8 @@ Public Class AddinModule
         ' Visual styles must be enabled before any form or control is created.
         Application.EnableVisualStyles()
 
-        CurrLang = GetSetting("DranoNia", "OlAutoMove", "CurrLang", "0")
-        LangCode = GetSetting("DranoNia", "OlAutoMove", "LangCode", "de-DE")
+        CurrLang = GetSetting(txtApp, txtSect, "CurrLang", "0")
+        LangCode = GetSetting(txtApp, txtSect, "LangCode", "de-DE")
 
         'UI Threads
         Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
@@ -492,16 +492,16 @@ Public Class AddinModule
         temp = AppDataPath()
 
         ' Get Language parameters from Registry
-        temp = GetSetting("DranoNia", "OlAutoMove", "CurrLang", "0")
+        temp = GetSetting(txtApp, txtSect, "CurrLang", "0")
         ' Val turns a non-numeric stored value into 0.
         CurrLang = Val(temp)
-        temp = GetSetting("DranoNia", "OlAutoMove", "DoProto", "0")
+        temp = GetSetting(txtApp, txtSect, "DoProto", "0")
         ' Only the exact string "1" turns the option on. Anything else, including "true",
         ' leaves it off.
         DoProto = (temp = "1")
-        temp = GetSetting("DranoNia", "OlAutoMove", "NoSound", "0")
+        temp = GetSetting(txtApp, txtSect, "NoSound", "0")
         NoSound = (temp = "1")
-        temp = GetSetting("DranoNia", "OlAutoMove", "DefaultFolder", "<Ordner wählen>")
+        temp = GetSetting(txtApp, txtSect, "DefaultFolder", "<Ordner wählen>")
         gstrDefFolder = temp
 
         ' The language should be loaded before any string constants are initialized.
@@ -609,14 +609,14 @@ Public Class AddinModule
         ' When running very first time
         Dim objRDO As Redemption.RDOFolder2
 
-        temp = GetSetting("DranoNia", "OlAutoMove", "FirstStart", "1")
+        temp = GetSetting(txtApp, txtSect, "FirstStart", "1")
         ' The flag is cleared even if Folders.Add fails, for example when the folder already
         ' exists. In that case the FolderPath read raises an error, SaveSetting is skipped,
         ' and DefaultFolder keeps its previous value.
         If temp = "1" Then
             objRDO = gobjRDO.Stores.DefaultStore.IPMRootFolder.Folders.Add("AutoMove-Tests", Outlook.OlItemType.olMailItem)
-            SaveSetting("DranoNia", "OlAutoMove", "DefaultFolder", objRDO.FolderPath)
-            SaveSetting("DranoNia", "OlAutoMove", "FirstStart", "0")
+            SaveSetting(txtApp, txtSect, "DefaultFolder", objRDO.FolderPath)
+            SaveSetting(txtApp, txtSect, "FirstStart", "0")
             ' The new folder is needed only for its path, so its COM reference is released at
             ' once.
             Runtime.InteropServices.Marshal.ReleaseComObject(objRDO)

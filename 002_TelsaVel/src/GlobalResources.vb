@@ -18,18 +18,18 @@ Public Module GlobalResources
         On Error Resume Next
         Dim lng As String
 
-        lng = GetSetting("DranoNia", "OlAutoMove", "CurrLang", "")
+        lng = GetSetting(txtApp, txtSect, "CurrLang", "")
         If lng <> "" Then
             CurrLang = CInt(lng)
         Else
-            CurrLang = CInt(GetSetting("DranoNia", "OlAutoMove", "CurrLang", "0"))
+            CurrLang = CInt(GetSetting(txtApp, txtSect, "CurrLang", "0"))
         End If
 
-        lng = GetSetting("DranoNia", "OlAutoMove", "LangCode", "")
+        lng = GetSetting(txtApp, txtSect, "LangCode", "")
         If lng <> "" Then
             LangCode = lng
         Else
-            LangCode = GetSetting("DranoNia", "OlAutoMove", "LangCode", "de-DE")
+            LangCode = GetSetting(txtApp, txtSect, "LangCode", "de-DE")
         End If
         LCShort = Left(LangCode, 2)
 

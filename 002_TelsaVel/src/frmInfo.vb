@@ -58,8 +58,8 @@ Public Class frmInfo
         lblCR.Top = IIf(HasHelp, lblCR.Top, lblProg.Top)
 
         ' The order document setting wins, and the order URL is read only when it is empty.
-        strVersion = GetSetting("DranoNia", "OlAutoMove", "BestellDOC", "")
-        If strVersion = "" Then strVersion = GetSetting("DranoNia", "OlAutoMove", "BestellURL", "")
+        strVersion = GetSetting(txtApp, txtSect, "BestellDOC", "")
+        If strVersion = "" Then strVersion = GetSetting(txtApp, txtSect, "BestellURL", "")
         btnShowOrder.Visible = HasWebSite Or (strVersion <> "")
 
         If txtProgName.Contains("App") Then

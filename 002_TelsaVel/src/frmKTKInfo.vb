@@ -33,8 +33,8 @@ Dim strAppName As String
 Dim strWeeklyName As String
 Dim strURL As String
 
-strURL = GetSetting("DranoNia", "OlAutoMove", "BestellDOC", "")
-If strURL = "" Then strURL = GetSetting("DranoNia", "OlAutoMove", "BestellURL", "")
+strURL = GetSetting(txtApp, txtSect, "BestellDOC", "")
+If strURL = "" Then strURL = GetSetting(txtApp, txtSect, "BestellURL", "")
 btnShowOrder.Visible = strURL <> "" Or True
 
 lblProdukt.Text = txtProgName

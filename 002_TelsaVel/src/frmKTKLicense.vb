@@ -101,7 +101,7 @@ Public Class frmKTKLicense
         On Error Resume Next
         ' "AU" only when InstallPath is set and AllUsersInstall.txt exists in it. Every other
         ' case, including a missing file, shows "CU".
-        strPath = GetSetting("DranoNia", "OlAutoMove", "InstallPath", "")
+        strPath = GetSetting(txtApp, txtSect, "InstallPath", "")
         If strPath <> "" Then
             strPath = AddSlash(strPath) & "AllUsersInstall.txt"
             If File.Exists(strPath) Then intRetVal = "1"
@@ -137,10 +137,10 @@ Public Class frmKTKLicense
                     IIf(CurrLang = 0, "Registriert für:", "Registered to:"))
 
         btnOrder.Text = IIf(CurrLang = 0, "Pro-Version bestellen", "Order Pro version")
-        strPath = GetSetting("DranoNia", "OlAutoMove", "BestellDOC", "")
+        strPath = GetSetting(txtApp, txtSect, "BestellDOC", "")
         ' BestellURL is only read if BestellDOC is empty. With neither set, the order button is
         ' hidden.
-        If strPath = "" Then strPath = GetSetting("DranoNia", "OlAutoMove", "BestellURL", "")
+        If strPath = "" Then strPath = GetSetting(txtApp, txtSect, "BestellURL", "")
         btnOrder.Visible = (strPath <> "")
 
         Select Case LICInfos.intLicType
@@ -359,7 +359,7 @@ Finito:
         On Error Resume Next
         CurrLang = SwitchToWhich
         ' The choice is stored, so it still applies on the next start.
-        SaveSetting("DranoNia", "OlAutoMove", "CurrLang", CStr(SwitchToWhich))
+        SaveSetting(txtApp, txtSect, "CurrLang", CStr(SwitchToWhich))
         GetTitleText()
         ' The title is rebuilt here as title plus suffix, unlike the split done on load.
         Me.Text = txtTitel & IIf(CurrLang = 0, " · Lizenz", " · License")

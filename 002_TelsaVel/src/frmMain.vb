@@ -14,11 +14,11 @@ Public Class frmMain
 
         Call modWinForms.SetFormOptics(Me, True, Nothing, False)
 
-        Dim strBuf As String = GetSetting("DranoNia", "OlAutoMove", "NoSound", "0")
+        Dim strBuf As String = GetSetting(txtApp, txtSect, "NoSound", "0")
         cbNoSound.Checked = (strBuf = "1")
 
         ' The default starts with "<", which the picker check relies on.
-        strBuf = GetSetting("DranoNia", "OlAutoMove", "DefaultFolder", "<Ordner wählen>")
+        strBuf = GetSetting(txtApp, txtSect, "DefaultFolder", "<Ordner wählen>")
         lblDefFolder.Text = LastPathName(strBuf, "")
         ttForm.SetToolTip(lblDefFolder, strBuf)
 
@@ -55,7 +55,7 @@ Public Class frmMain
             Exit Sub
         End If
 
-        SaveSetting("DranoNia", "OlAutoMove", "NoSound", CStr(IIf(cbNoSound.Checked, "1", "0")))
+        SaveSetting(txtApp, txtSect, "NoSound", CStr(IIf(cbNoSound.Checked, "1", "0")))
         ' Updates the global so the choice applies at once.
         NoSound = cbNoSound.Checked
 
@@ -109,7 +109,7 @@ Public Class frmMain
 
                     ' Updates the running session as well as the stored setting.
                     gstrDefFolder = objFolder.FolderPath
-                    SaveSetting("DranoNia", "OlAutoMove", "DefaultFolder", objFolder.FolderPath)
+                    SaveSetting(txtApp, txtSect, "DefaultFolder", objFolder.FolderPath)
 
                 End If
 

@@ -32,7 +32,7 @@ Module modKrypton
         Dim iTheme As Integer
 
         'Standard-Tastensatz setzen
-        strDefPalette = GetSetting("DranoNia", "OlAutoMove", "PaletteMode", "-1")
+        strDefPalette = GetSetting(txtApp, txtSect, "PaletteMode", "-1")
         ' "-1" means no saved palette; a default is then derived from the host version and is not
         ' written back.
         If strDefPalette = "-1" Then
@@ -391,7 +391,7 @@ skipDropDowns:
             aPanel.StateNormal.Color2 = Color.White
 
             '19.02.2015 Layout Button
-            s = GetSetting("DranoNia", "OlAutoMove", "Gradient", "-1")
+            s = GetSetting(txtApp, txtSect, "Gradient", "-1")
             ' No saved gradient means code 4; codes outside 0..5 leave ColorStyle as it was.
             If s = "-1" Then s = "4"
 
@@ -405,14 +405,14 @@ skipDropDowns:
                     Case 5 : .StateNormal.ColorStyle = CType(20, PaletteColorStyle)
                 End Select
 
-                s = GetSetting("DranoNia", "OlAutoMove", "GradientAngle", "-135")
+                s = GetSetting(txtApp, txtSect, "GradientAngle", "-135")
                 ' Angle in degrees, default -135.
                 .StateNormal.ColorAngle = Val(s)
             End With
 
         End If
 
-        s = GetSetting("DranoNia", "OlAutoMove", "TaskpanesPalette", "0")
+        s = GetSetting(txtApp, txtSect, "TaskpanesPalette", "0")
         Select Case Val(s)
             ' A Nothing form fails the TypeOf test, so the global palette is used.
             Case 0 : If TypeOf aForm Is KryptonForm Then pmPanes = aForm.PaletteMode Else pmPanes = gobjKryptonManager.GlobalPaletteMode

@@ -90,9 +90,9 @@ Public Module modMsgBoxExInpBoxEx
       End If
       .picInfo.Top = .btnOK.Top
 
-      sTmp = GetSetting(AppName:="DranoNia", Section:="OlAutoMove", Key:="MsgSounds", Default:="0")
+      sTmp = GetSetting(AppName:=txtApp, Section:=txtSect, Key:="MsgSounds", Default:="0")
       If sTmp = "1" Then
-        sTmp = GetSetting(AppName:="DranoNia", Section:="OlAutoMove", Key:="InstallPath", Default:="")
+        sTmp = GetSetting(AppName:=txtApp, Section:=txtSect, Key:="InstallPath", Default:="")
         If sTmp <> "" Then
           strWav = AddSlash(sTmp) & "Boing.wav"
           If Dir(strWav) <> "" Then
@@ -235,9 +235,9 @@ Public Module modMsgBoxExInpBoxEx
         .CancelButton = btn
       End If
 
-      sTmp = GetSetting(AppName:="DranoNia", Section:="OlAutoMove", Key:="MsgSounds", Default:="0")
+      sTmp = GetSetting(AppName:=txtApp, Section:=txtSect, Key:="MsgSounds", Default:="0")
       If sTmp = "1" Then
-        sTmp = GetSetting(AppName:="DranoNia", Section:="OlAutoMove", Key:="InstallPath", Default:="")
+        sTmp = GetSetting(AppName:=txtApp, Section:=txtSect, Key:="InstallPath", Default:="")
         If sTmp <> "" Then
           ' Info and Question play Boing.wav and all other icons play Oops.wav. If the file is
           ' missing, there is only a beep, and only when DoSounds is set.

@@ -16,7 +16,7 @@ Public Module modWriteLog
 
         On Error Resume Next
 
-        sFile = AppDataPath() & "ErrorLOG.txt"
+        sFile = AppDataPath() & LOGFile
 
         fsLOG = New FileStream(sFile, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
         sLOG = New StreamWriter(fsLOG)
@@ -91,7 +91,7 @@ Public Module modWriteLog
 
         On Error Resume Next
 
-        strf = AppDataPath() & "ErrorLOG.txt"
+        strf = AppDataPath() & LOGFile
         If Not IO.File.Exists(strf) Then
             If Not BeQuiet Then MsgBoxError(IIf(CurrLang = 0, "LOG-Datei nicht gefunden...", "LOG file not found..."), "", "", False)
             Exit Sub
@@ -125,7 +125,7 @@ Public Module modWriteLog
         ' Closing pushes all buffered entries into the file before it is read.
         CloseLOG()
 
-        strf = AppDataPath() & "ErrorLOG.txt"
+        strf = AppDataPath() & LOGFile
         If Not IO.File.Exists(strf) Then
             MsgBoxError(IIf(CurrLang = 0, "LOG-Datei nicht gefunden...", "LOG file not found..."), "", "", False)
             Exit Sub
@@ -154,7 +154,7 @@ Public Module modWriteLog
 
         On Error Resume Next
 
-        strf = AppDataPath() & "ErrorLOG.txt"
+        strf = AppDataPath() & LOGFile
         If Not IO.File.Exists(strf) Then
             MsgBoxError(IIf(CurrLang = 0, "LOG-Datei nicht gefunden...", "LOG file not found..."), "", "", False)
             Exit Sub
@@ -173,7 +173,7 @@ Public Module modWriteLog
 
         On Error Resume Next
 
-        strf = AppDataPath() & "ErrorLOG.txt"
+        strf = AppDataPath() & LOGFile
         If Not IO.File.Exists(strf) Then
             MsgBoxError(IIf(CurrLang = 0, "LOG-Datei nicht gefunden...", "LOG file not found..."), "", "", False)
             Exit Sub

@@ -68,8 +68,8 @@ Public Class ucCommonOptions
 
         CurrLang = intLang
         LangCode = IIf(intLang = 0, "de-DE", "en-US")
-        SaveSetting("DranoNia", "OlAutoMove", "CurrLang", CStr(CurrLang))
-        SaveSetting("DranoNia", "OlAutoMove", "LangCode", LangCode)
+        SaveSetting(txtApp, txtSect, "CurrLang", CStr(CurrLang))
+        SaveSetting(txtApp, txtSect, "LangCode", LangCode)
         Call GetTitleText()
 
         RaiseEvent ucCO_LanguageChanged(LangCode)
