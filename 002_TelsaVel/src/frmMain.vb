@@ -84,7 +84,7 @@ Public Class frmMain
         If (Err.Number Or objFolder Is Nothing) = 0 Then
 
             'nur Nachrichtenordner
-            If objFolder.DefaultItemType <> 0 Then
+            If objFolder.DefaultItemType <> rdoItemType.olMailItem Then
                 MsgBoxError("Ordner ist kein Nachrichtenordner!", "", "", False)
             Else
 

@@ -643,10 +643,9 @@ skipDropDowns:
                     obj = New Font(objFontFamily.Name, 8, FontStyle.Regular)
                     obj.ToLogFont(lf)
                     obj.Dispose()
-                    ' lfCharSet 2 is SYMBOL_CHARSET; the empty branches skip fonts. With both
-                    ' flags False nothing is added.
-                    If blnSymFonts = False And lf.lfCharSet = 2 Then
-                    ElseIf blnNormFonts = False And lf.lfCharSet <> 2 Then
+                    ' The empty branches skip fonts. With both flags False nothing is added.
+                    If blnSymFonts = False And lf.lfCharSet = LOGFONT.FontCharSet.SYMBOL_CHARSET Then
+                    ElseIf blnNormFonts = False And lf.lfCharSet <> LOGFONT.FontCharSet.SYMBOL_CHARSET Then
                     Else
                         .Items.Add(objFontFamily.Name)
                     End If

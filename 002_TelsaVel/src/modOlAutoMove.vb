@@ -442,12 +442,12 @@ ende:
 
         Err.Clear()
         ' The default folder, or Nothing, is passed as the folder the picker starts in.
-        objFolder = gobjRDO.PickFolder(objFolder, strTitle, GetActiveWindow, CType(1, Redemption.rdoPickFolderFlags), CType(0, Redemption.rdoItemType))
+        objFolder = gobjRDO.PickFolder(objFolder, strTitle, GetActiveWindow, Redemption.rdoPickFolderFlags.pfUseNewUI, Redemption.rdoItemType.olMailItem)
         If Err.Number Or objFolder Is Nothing Then
             GoTo ende
         End If
-        ' DefaultItemType 0 is olMailItem, so only mail folders are accepted.
-        If objFolder.DefaultItemType <> 0 Then
+        ' Only mail folders are accepted.
+        If objFolder.DefaultItemType <> Redemption.rdoItemType.olMailItem Then
             MsgBoxError(String.Format(My.Resources.AddInResources.ErrorNoMailfolder), String.Empty, String.Empty, False)
             GoTo ende
         End If
