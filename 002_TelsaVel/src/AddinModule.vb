@@ -40,7 +40,7 @@ Public Class AddinModule
     Friend WithEvents rbtnFileManuINSP As AddinExpress.MSO.ADXRibbonButton
     Friend WithEvents rbtnFileAutoINSP As AddinExpress.MSO.ADXRibbonButton
     Friend WithEvents rgrpAutoMoveCompose As AddinExpress.MSO.ADXRibbonGroup
-    Friend WithEvents adxRibbonGrpINSP As AddinExpress.MSO.ADXRibbonTab
+    Friend WithEvents adxRibbonTabINSP As AddinExpress.MSO.ADXRibbonTab
     Friend WithEvents rbtnFileManuEXPL As AddinExpress.MSO.ADXRibbonButton
     Friend WithEvents rbtnAddDefEXPL As AddinExpress.MSO.ADXRibbonButton
     Friend WithEvents rbtnFileAutoEXPL As AddinExpress.MSO.ADXRibbonButton
@@ -75,7 +75,7 @@ Public Class AddinModule
         Me.rbtnHelp = New AddinExpress.MSO.ADXRibbonButton(Me.components)
         Me.rbtnOptions = New AddinExpress.MSO.ADXRibbonButton(Me.components)
         Me.ilIcons_32 = New System.Windows.Forms.ImageList(Me.components)
-        Me.adxRibbonGrpINSP = New AddinExpress.MSO.ADXRibbonTab(Me.components)
+        Me.adxRibbonTabINSP = New AddinExpress.MSO.ADXRibbonTab(Me.components)
         Me.rgrpAutoMoveCompose = New AddinExpress.MSO.ADXRibbonGroup(Me.components)
         Me.rsbtnINSP = New AddinExpress.MSO.ADXRibbonSplitButton(Me.components)
         Me.rmnuINSP = New AddinExpress.MSO.ADXRibbonMenu(Me.components)
@@ -185,11 +185,11 @@ Public Class AddinModule
         Me.ilIcons_32.ImageStream = CType(resources.GetObject("ilIcons_32.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ilIcons_32.TransparentColor = System.Drawing.Color.Transparent
         Me.ilIcons_32.Images.SetKeyName(0, "FileAuto")
-        resources.ApplyResources(Me.adxRibbonGrpINSP, "adxRibbonGrpINSP")
-        Me.adxRibbonGrpINSP.Controls.Add(Me.rgrpAutoMoveCompose)
-        Me.adxRibbonGrpINSP.Id = "adxRibbonGrpINSP"
-        Me.adxRibbonGrpINSP.IdMso = "TabReadMessage"
-        Me.adxRibbonGrpINSP.Ribbons = CType(32769, AddinExpress.MSO.ADXRibbons)
+        resources.ApplyResources(Me.adxRibbonTabINSP, "adxRibbonGrpINSP")
+        Me.adxRibbonTabINSP.Controls.Add(Me.rgrpAutoMoveCompose)
+        Me.adxRibbonTabINSP.Id = "adxRibbonGrpINSP"
+        Me.adxRibbonTabINSP.IdMso = "TabReadMessage"
+        Me.adxRibbonTabINSP.Ribbons = CType(32769, AddinExpress.MSO.ADXRibbons)
         resources.ApplyResources(Me.rgrpAutoMoveCompose, "rgrpAutoMoveCompose")
         Me.rgrpAutoMoveCompose.Controls.Add(Me.rsbtnINSP)
         Me.rgrpAutoMoveCompose.Id = "rgrpAutoMoveCompose"
@@ -543,21 +543,21 @@ Public Class AddinModule
 
         ' Handle Dual File - DLL-Versions
         Dim temp As String
-        Dim gstrFuncLibName As String
-        Dim gstrFuncLib As String
-        Dim gstrFuncLib32 As String
-        Dim gstrFuncLib64 As String
-        Dim gstrProgPath As String
+        Dim strFuncLibName As String
+        Dim strFuncLib As String
+        Dim strFuncLib32 As String
+        Dim strFuncLib64 As String
+        Dim strProgPath As String
 
         ' The trailing separator lets file names be appended directly, e.g. "...\" &
         ' "OBVATO_FuncLib.dll".
-        gstrProgPath = AddSlash(AppDomain.CurrentDomain.BaseDirectory)
+        strProgPath = AddSlash(AppDomain.CurrentDomain.BaseDirectory)
 
         ' Each base name in this array gets the same 32/64 handling.
-        For Each gstrFuncLibName In New String() {"OBVATO_FuncLib"}
-            gstrFuncLib = gstrFuncLibName & ".dll"
-            gstrFuncLib32 = gstrFuncLibName & "32.dll"
-            gstrFuncLib64 = gstrFuncLibName & "64.dll"
+        For Each strFuncLibName In New String() {"OBVATO_FuncLib"}
+            strFuncLib = strFuncLibName & ".dll"
+            strFuncLib32 = strFuncLibName & "32.dll"
+            strFuncLib64 = strFuncLibName & "64.dll"
 
             ' This keeps one copy under the plain name, matching the host bitness, with the
             ' other still suffixed. For example, on a 64-bit host with FuncLib.dll and
@@ -565,33 +565,33 @@ Public Class AddinModule
             ' is then renamed back to FuncLib.dll. If neither suffixed copy exists, the plain
             ' file is deleted and the rename below fails silently, so no file is left under
             ' the plain name.
-            If System.IO.File.Exists(gstrProgPath & gstrFuncLib) Then
-                If System.IO.File.Exists(gstrProgPath & gstrFuncLib32) And _
-                    System.IO.File.Exists(gstrProgPath & gstrFuncLib64) Then
+            If System.IO.File.Exists(strProgPath & strFuncLib) Then
+                If System.IO.File.Exists(strProgPath & strFuncLib32) And _
+                    System.IO.File.Exists(strProgPath & strFuncLib64) Then
                     ' Both Dual Versions exists
                     ' Just delete the orig. Dual File here
-                    My.Computer.FileSystem.DeleteFile(gstrProgPath & gstrFuncLib)
-                ElseIf System.IO.File.Exists(gstrProgPath & gstrFuncLib32) Then
+                    My.Computer.FileSystem.DeleteFile(strProgPath & strFuncLib)
+                ElseIf System.IO.File.Exists(strProgPath & strFuncLib32) Then
                     ' The other dual version 64 exists
                     ' So rename this version to 64
-                    My.Computer.FileSystem.RenameFile(gstrProgPath & gstrFuncLib, gstrFuncLibName & "64.dll")
-                ElseIf System.IO.File.Exists(gstrProgPath & gstrFuncLib64) Then
+                    My.Computer.FileSystem.RenameFile(strProgPath & strFuncLib, strFuncLib64)
+                ElseIf System.IO.File.Exists(strProgPath & strFuncLib64) Then
                     ' The other dual version 32 exists
                     ' So rename this version to 32
-                    My.Computer.FileSystem.RenameFile(gstrProgPath & gstrFuncLib, gstrFuncLibName & "32.dll")
+                    My.Computer.FileSystem.RenameFile(strProgPath & strFuncLib, strFuncLib32)
                 Else
                     ' No other Dual-File - Version exists
                     ' Whatever - so delete the orig FuncLib-DLL
-                    My.Computer.FileSystem.DeleteFile(gstrProgPath & gstrFuncLib)
+                    My.Computer.FileSystem.DeleteFile(strProgPath & strFuncLib)
                 End If
             End If
             ' RenameFile takes a bare file name as its second argument, not a path. A file
             ' that is in use cannot be renamed, and On Error Resume Next skips the failure
             ' without notice.
             If Me.HostBitness = ADXHostBitness.Bitness32 Then
-                My.Computer.FileSystem.RenameFile(gstrProgPath & gstrFuncLib32, gstrFuncLibName & ".dll")
+                My.Computer.FileSystem.RenameFile(strProgPath & strFuncLib32, strFuncLib)
             Else
-                My.Computer.FileSystem.RenameFile(gstrProgPath & gstrFuncLib64, gstrFuncLibName & ".dll")
+                My.Computer.FileSystem.RenameFile(strProgPath & strFuncLib64, strFuncLib)
             End If
         Next
 
@@ -718,7 +718,7 @@ Public Class AddinModule
         ' Replace the UI-Translation for all CommandBars with Caller=this
         ' OBVATOTranslator.dll needed
         Call SwitchRibbonLanguage(adxRibbonTabEXPL, resources)
-        Call SwitchRibbonLanguage(adxRibbonGrpINSP, resources)
+        Call SwitchRibbonLanguage(adxRibbonTabINSP, resources)
 
         Call TranslateToolbar(cmdbarAutoMoveEXPL, resources)
         Call TranslateToolbar(cmdbarAutoMoveINSP, resources)
@@ -731,7 +731,7 @@ Public Class AddinModule
         End If
 
         adxRibbonTabEXPL.Invalidate()
-        adxRibbonGrpINSP.Invalidate()
+        adxRibbonTabINSP.Invalidate()
         rgrpAutoMoveEXPL.Invalidate()
 
         ' Lets pending messages from the invalidation run before the pane is closed and
@@ -767,15 +767,14 @@ Public Class AddinModule
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(LangCode)
 
-        Dim temp As String = sender.ControlTag
         ' ControlTag values end in "EXPL" or "INSP", so the last four characters tell
         ' ProcessMails where the click came from, e.g. "tbbtnFileAutoINSP" gives "INSP". A new
         ' button must keep that suffix.
-        temp = Right(temp, 4)
+        Dim strTag As String = Right(sender.ControlTag, 4)
 
-        If ProcessMails(temp, "Auto") Then
+        If ProcessMails(strTag, "Auto") Then
 
-            If temp = "INSP" Then
+            If strTag = "INSP" Then
 
                 ' Only an "INSP" click closes the open item, and only when ProcessMails
                 ' returns True. The item is saved as it is closed.
@@ -804,12 +803,11 @@ Public Class AddinModule
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(LangCode)
 
-        Dim temp As String = sender.ControlTag
-        temp = Right(temp, 4)
+        Dim strTag As String = Right(sender.ControlTag, 4)
 
-        If ProcessMails(temp, "Manu") Then
+        If ProcessMails(strTag, "Manu") Then
 
-            If temp = "INSP" Then
+            If strTag = "INSP" Then
 
                 gobjOutlook.ActiveInspector.Close(Outlook.OlInspectorClose.olSave)
 
@@ -827,10 +825,9 @@ Public Class AddinModule
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(LangCode)
 
-        Dim temp As String = sender.ControlTag
-        temp = Right(temp, 4)
+        Dim strTag As String = Right(sender.ControlTag, 4)
 
-        Dim blnFiled As Boolean = ProcessMails(temp, "AddDef")
+        Dim blnFiled As Boolean = ProcessMails(strTag, "AddDef")
 
         If NewDefAdded Then
             If Not IsNothing(adxTPAutoMove.GetCurrentForm()) Then
@@ -839,7 +836,7 @@ Public Class AddinModule
         End If
 
         ' As in the filing handlers, the inspector is closed only when ProcessMails returns True.
-        If temp = "INSP" And blnFiled Then
+        If strTag = "INSP" And blnFiled Then
 
             gobjOutlook.ActiveInspector.Close(Outlook.OlInspectorClose.olSave)
 
@@ -940,15 +937,14 @@ Public Class AddinModule
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(LangCode)
 
-        Dim temp As String = sender.ID
         ' Ribbon IDs follow the same suffix rule as ControlTag: "rsbtnINSP" and
         ' "rbtnFileAutoINSP" both give "INSP". This handler serves the split button itself as
         ' well as the two FileAuto menu items.
-        temp = Right(temp, 4)
+        Dim strTag As String = Right(sender.ID, 4)
 
-        If ProcessMails(temp, "Auto") Then
+        If ProcessMails(strTag, "Auto") Then
 
-            If temp = "INSP" Then
+            If strTag = "INSP" Then
 
                 gobjOutlook.ActiveInspector.Close(Outlook.OlInspectorClose.olSave)
 
@@ -972,12 +968,11 @@ Public Class AddinModule
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(LangCode)
 
-        Dim temp As String = sender.ID
-        temp = Right(temp, 4)
+        Dim strTag As String = Right(sender.ID, 4)
 
-        If ProcessMails(temp, "Manu") Then
+        If ProcessMails(strTag, "Manu") Then
 
-            If temp = "INSP" Then
+            If strTag = "INSP" Then
 
                 gobjOutlook.ActiveInspector.Close(Outlook.OlInspectorClose.olSave)
 
@@ -995,12 +990,11 @@ Public Class AddinModule
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(LangCode)
 
-        Dim temp As String = sender.ID
-        temp = Right(temp, 4)
+        Dim strTag As String = Right(sender.ID, 4)
 
-        If ProcessMails(temp, "AddDef") Then
+        If ProcessMails(strTag, "AddDef") Then
 
-            If temp = "INSP" Then
+            If strTag = "INSP" Then
 
                 gobjOutlook.ActiveInspector.Close(Outlook.OlInspectorClose.olSave)
 

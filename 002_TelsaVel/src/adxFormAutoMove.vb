@@ -48,7 +48,7 @@ Public Class adxFormAutoMove
         ' Once ShowTP is False, the next BeforeFormShow hides the pane again.
         ShowTP = False
         CurrTP = Nothing
-    End Sub 'TasComponents1_AfterFormHide
+    End Sub
 
     Private Sub adxFormAutoMove_ADXBeforeFormShow() Handles MyBase.ADXBeforeFormShow
         On Error Resume Next
@@ -70,7 +70,7 @@ Public Class adxFormAutoMove
 
         Startup = False
 
-    End Sub 'TasComponents1_BeforeFormShow
+    End Sub
 
     Private Sub adxFormAutoMove_Load(ByVal sender As System.Object, _
                                          ByVal e As System.EventArgs) Handles MyBase.Load
@@ -234,7 +234,7 @@ Public Class adxFormAutoMove
 
     Private Sub lblFolder_LinkClicked(sender As System.Object, e As System.EventArgs) Handles lblFolder.LinkClicked
 
-        Dim madr As String
+        Dim strFolderPath As String
         Dim MailFolder As RDOFolder2 = Nothing
 
 
@@ -248,14 +248,14 @@ Public Class adxFormAutoMove
 
         ' The tooltip holds the selected record's folder path. It is set when a row is selected
         ' and after a folder is picked.
-        madr = ttForm.GetToolTip(lblFolder)
+        strFolderPath = ttForm.GetToolTip(lblFolder)
 
         ' A tooltip that starts with "<" is not looked up as a path.
-        If madr.StartsWith("<") = False Then
+        If strFolderPath.StartsWith("<") = False Then
 
             ' Mailcard - Ordner öffnen
             Err.Clear()
-            MailFolder = gobjRDO.GetFolderFromPath(madr)
+            MailFolder = gobjRDO.GetFolderFromPath(strFolderPath)
             ' When the stored path cannot be resolved, MailFolder stays Nothing and the picker
             ' opens without a preselected folder.
             If (Err.Number Or (MailFolder Is Nothing)) <> 0 Then

@@ -116,7 +116,7 @@ Public Class frmInfo
         runURL("http://www.addin-catalog.example/katalog", ProcessWindowStyle.Maximized, False)
     End Sub
 
-    Private Sub picLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAdr.Click
+    Private Sub lblAdr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAdr.Click
         runURL("http://www.publisher.example", ProcessWindowStyle.Maximized, False)
     End Sub
 

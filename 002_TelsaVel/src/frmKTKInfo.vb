@@ -146,7 +146,7 @@ Private Sub lblSytaTix_LinkClicked(ByVal sender As Object, ByVal e As System.Win
 runURL("http://www.plugin-galerie.example/katalog", ProcessWindowStyle.Maximized, False)
 End Sub
 
-Private Sub llKatalog_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llInfoMail.LinkClicked
+Private Sub llInfoMail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llInfoMail.LinkClicked
 Dim str As String
 str = IIf(CurrLang = 0, "Kataloganforderung...", "Infos...")
 runURL("mailto:katalog@dranonia.example?Subject=" & str, ProcessWindowStyle.Maximized, False)

@@ -323,15 +323,15 @@ Public Module modMsgBoxExInpBoxEx
                         Optional ByVal strTitle As String = "", Optional TimeOutSeconds As Integer = 0, _
                         Optional ByVal ParentHandle As Object = Nothing, _
                         Optional ByVal strInfos As String = "", _
-                        Optional ByVal AlterMode As Boolean = False)
+                        Optional ByVal AlertMode As Boolean = False)
 
     On Error Resume Next
 
     If strTitle = "" Then strTitle = txtTitel
     If ParentHandle IsNot Nothing Then
-      MsgBoxEx(strMsg, Nothing, eIcons.vbInfo, 1, 0, , strTitle, strInfos, XPos:=-1, YPos:=-1, TimeOutSeconds:=TimeOutSeconds, ParentHandle:=ParentHandle, AlertMode:=AlterMode)
+      MsgBoxEx(strMsg, Nothing, eIcons.vbInfo, 1, 0, , strTitle, strInfos, XPos:=-1, YPos:=-1, TimeOutSeconds:=TimeOutSeconds, ParentHandle:=ParentHandle, AlertMode:=AlertMode)
     Else
-      MsgBoxEx(strMsg, Nothing, eIcons.vbInfo, 1, 0, , strTitle, strInfos, XPos:=-1, YPos:=-1, TimeOutSeconds:=TimeOutSeconds, ParentHandle:=Nothing, AlertMode:=AlterMode)
+      MsgBoxEx(strMsg, Nothing, eIcons.vbInfo, 1, 0, , strTitle, strInfos, XPos:=-1, YPos:=-1, TimeOutSeconds:=TimeOutSeconds, ParentHandle:=Nothing, AlertMode:=AlertMode)
     End If
     DoEvents()
   End Sub

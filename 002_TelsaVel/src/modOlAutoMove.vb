@@ -176,7 +176,7 @@ gleich:
         Dim objFolder As Redemption.RDOFolder2 = Nothing
         Dim objRDOMail As Redemption.RDOMail = Nothing
         Dim objRDORecipient As Redemption.RDORecipient = Nothing
-        Dim FilePath As String
+        Dim strFolderPath As String
         Dim arrIDs As New ArrayList()
         Dim MsgInfo, MsgEID, MsgStoreID As String
 
@@ -270,9 +270,9 @@ gleich:
                         ' X still points at the matching rule because the loop was left with Exit
                         ' For.
                         With arrRecs(X)
-                            FilePath = MyTrim(arrRecs(X).strFolderPath)
+                            strFolderPath = MyTrim(.strFolderPath)
                             Err.Clear()
-                            objFolder = gobjRDO.GetFolderFromPath(FilePath)
+                            objFolder = gobjRDO.GetFolderFromPath(strFolderPath)
                             If Err.Number Or objFolder Is Nothing Then
                                 MsgBoxError(String.Format(My.Resources.AddInResources.ErrorAccessingFolder, Trim(.strFolderName), Err.Description), String.Empty, String.Empty, False)
                                 GoTo nextmail

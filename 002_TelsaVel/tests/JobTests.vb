@@ -115,7 +115,7 @@ Public Class JobTests
 
 End Class
 
-Public Class JobTests2
+Public Class DialogAndServiceJobTests
 
     <Fact>
     Public Sub Options_OpensDespiteNoLicence_SavesSoundAndDefaultFolder_EnglishSwitchesRibbon()
