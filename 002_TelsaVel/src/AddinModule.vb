@@ -874,8 +874,6 @@ Public Class AddinModule
     ' Handle Toolbar / Ribbon - Click 
     Private Sub tbbtnOptions1_Click(ByVal sender As Object) Handles tbbtnOptions1.Click, tbbtnOptions2.Click
 
-        Dim result As String = ""
-
         On Error Resume Next
 
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(LangCode)
@@ -897,7 +895,6 @@ Public Class AddinModule
         'Turn on the Options Form
         With New frmMain
             .ShowDialog()
-            result = .Tag
             .Dispose()
         End With
 

@@ -168,7 +168,6 @@ skipDropDowns:
     Sub SwitchToLanguage(ByVal frm As Object, ByVal lng As String, Optional tt As ToolTip = Nothing)
         Dim ctl As Object
         Dim blnDfltCursor As Boolean = False
-        Dim blnIntSetting As Boolean = False
 
 
         On Error Resume Next

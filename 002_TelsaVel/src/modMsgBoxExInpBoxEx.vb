@@ -208,7 +208,7 @@ Public Module modMsgBoxExInpBoxEx
       ' index i drives control "btn" & (i + 1), so button numbers are 1-based. Example: form width
       ' 500 and 75 px buttons put the last button at 417 and the one before it at 334.
       For i = UBound(arrButtons) To LBound(arrButtons) Step -1
-        btn = .Controls("btn" & "" & i + 1)
+        btn = .Controls("btn" & (i + 1))
         With btn
           .Visible = True
           .Text = " " & arrButtons(i).ToString & " "
@@ -224,14 +224,14 @@ Public Module modMsgBoxExInpBoxEx
 
       ' DefBtn and EscBtn use the same 1-based numbers, and 0 leaves them unset.
       If DefBtn <> 0 Then
-        btn = .Controls("btn" & "" & DefBtn)
+        btn = .Controls("btn" & DefBtn)
         .AcceptButton = btn
         btn.Select()
         btn.Focus()
       End If
 
       If EscBtn <> 0 Then
-        btn = .Controls("btn" & "" & EscBtn)
+        btn = .Controls("btn" & EscBtn)
         .CancelButton = btn
       End If
 

@@ -175,7 +175,6 @@ gleich:
         Dim strSender, strSenderName, strSenderEmail As String
         Dim objFolder As Redemption.RDOFolder2 = Nothing
         Dim objRDOMail As Redemption.RDOMail = Nothing
-        Dim objRDORecipient As Redemption.RDORecipient = Nothing
         Dim strFolderPath As String
         Dim arrIDs As New ArrayList()
         Dim MsgInfo, MsgEID, MsgStoreID As String
@@ -332,10 +331,6 @@ ende:
         DoEvents()
 
         ' Only the last mail and folder references are released here.
-        If Not objRDORecipient Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objRDORecipient)
-            objRDORecipient = Nothing
-        End If
         If Not objRDOMail Is Nothing Then
             System.Runtime.InteropServices.Marshal.ReleaseComObject(objRDOMail)
             objRDOMail = Nothing

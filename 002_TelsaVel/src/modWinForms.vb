@@ -175,7 +175,6 @@ Public Module modWinForms
     Public Sub SwitchToLanguage(ByVal frm As Object, ByVal lng As String, Optional ByVal tt As ToolTip = Nothing)
         Dim s As String
         Dim blnCurCursor1 As Boolean = False
-        Dim blnCurCursor2 As Boolean = False
         On Error Resume Next
 
         crm = New ComponentResourceManager(frm.GetType)
@@ -279,8 +278,7 @@ Public Module modWinForms
             End With
         ElseIf TypeOf aControl Is ListView Then
             With CType(aControl, ListView)
-                Dim il As ImageList = New ImageList
-                il = .SmallImageList
+                Dim il As ImageList = .SmallImageList
                 Dim Height As Integer = il.ImageSize.Height * SclFct
                 Dim Width As Integer = il.ImageSize.Width * SclFct
                 Dim newil As ImageList = New ImageList

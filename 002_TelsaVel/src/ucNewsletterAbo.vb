@@ -104,8 +104,7 @@ Public Class ucNewsletterAbo
             .UseShellExecute = True
         End With
 
-        Dim pp As Process
-        pp = Process.Start(ps)
+        Process.Start(ps)
         DoEvents()
         Cursor.Current = Cursors.Default
         DoEvents()
