@@ -10,13 +10,13 @@ namespace Interop.Redemption
     /// <summary>
     /// Runtime callable wrapper for a Redemption PST store. ComImport with this Guid makes "new
     /// RDOPstStoreClass()" create the COM object by this CLSID, so the Guid must not change.
-    /// ClassInterface((short) 0) is ClassInterfaceType.None: no class interface is generated, and
+    /// ClassInterfaceType.None: no class interface is generated, and
     /// callers reach members only through the listed interfaces. The ComSourceInterfaces string is
     /// a list ending in a double null; it names the event source that IRDOStoreEvents_Event hooks
     /// into, so renaming that interface without updating this string breaks event subscription.
     /// </summary>
     [Guid("1610B46D-DE35-4F66-9CDA-B2C50D64F10E")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComSourceInterfaces("Interop.Redemption.IRDOStoreEvents\0\0")]
     [ComImport]
     public class RDOPstStoreClass : IRDOPstStore, RDOPstStore, IRDOStoreEvents_Event
@@ -102,7 +102,7 @@ namespace Interop.Redemption
     /// </summary>
     [Guid("E30C9868-949A-4BE5-8DD5-BE34B1FDFDF4")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionCategorizeMessageClass : IRDOQuickStepActionCategorizeMessage, RDOQuickStepActionCategorizeMessage
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -110,7 +110,7 @@ namespace Interop.Redemption
         public virtual extern void Delete();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     [Guid("0ECF2B72-6D10-41B2-A0CB-D8F5D2ABF17D")]
     public class RDOQuickStepActionAlwaysMoveMessagesInThisConversationClass : IRDOQuickStepActionAlwaysMoveMessagesInThisConversation, RDOQuickStepActionAlwaysMoveMessagesInThisConversation
@@ -121,7 +121,7 @@ namespace Interop.Redemption
     }
 
     [Guid("AE9CED1F-0718-4AF2-BAF3-3511E45FC7FE")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     public class RDOQuickStepActionClass : IRDOQuickStepAction, RDOQuickStepAction
     {
@@ -132,7 +132,7 @@ namespace Interop.Redemption
 
     [Guid("70A6F563-6852-403E-A663-9B49A903EC07")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionClearCategoriesClass : IRDOQuickStepActionClearCategories, RDOQuickStepActionClearCategories
     {
         [DispId(1610743821)]
@@ -141,7 +141,7 @@ namespace Interop.Redemption
     }
 
     [Guid("199C81C1-B9BD-4842-95F7-2ED8DF804B39")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     public class RDOQuickStepActionClearFlagsClass : IRDOQuickStepActionClearFlags, RDOQuickStepActionClearFlags
     {
@@ -150,7 +150,7 @@ namespace Interop.Redemption
         public virtual extern void Delete();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [Guid("606FBEEC-2B6C-479A-8120-7774C9945788")]
     [ComImport]
     public class RDOQuickStepActionCopyToFolderClass : IRDOQuickStepActionCopyToFolder, RDOQuickStepActionCopyToFolder
@@ -160,7 +160,7 @@ namespace Interop.Redemption
         public virtual extern void Delete();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     [Guid("60790F59-60A8-495E-BF6C-762D2F3CB16C")]
     public class RDOQuickStepActionCreateAppointmentWithAttachmentClass : IRDOQuickStepActionCreateAppointmentWithAttachment, RDOQuickStepActionCreateAppointmentWithAttachment
@@ -172,7 +172,7 @@ namespace Interop.Redemption
 
     [ComImport]
     [Guid("918E04A9-74AA-4432-8C67-CD0826A26CCF")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionCreateAppointmentWithTextOfMessageClass : IRDOQuickStepActionCreateAppointmentWithTextOfMessage, RDOQuickStepActionCreateAppointmentWithTextOfMessage
     {
         /// <summary>
@@ -184,7 +184,7 @@ namespace Interop.Redemption
 
     [Guid("9304C718-313F-4C90-8F31-145A0C9AD4E3")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionCreateTaskWithAttachmentClass : IRDOQuickStepActionCreateTaskWithAttachment, RDOQuickStepActionCreateTaskWithAttachment
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -193,7 +193,7 @@ namespace Interop.Redemption
     }
 
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [Guid("350AFD01-6ADC-49C9-81B0-FBF1FA3D586A")]
     public class RDOQuickStepActionCreateTaskWithTextOfMessageClass : IRDOQuickStepActionCreateTaskWithTextOfMessage, RDOQuickStepActionCreateTaskWithTextOfMessage
     {
@@ -204,7 +204,7 @@ namespace Interop.Redemption
 
     [Guid("9BAA94A4-96AF-43C8-B31B-C747C66DB75C")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionDeleteMessageClass : IRDOQuickStepActionDeleteMessage, RDOQuickStepActionDeleteMessage
     {
         [DispId(1610743821)]
@@ -212,7 +212,7 @@ namespace Interop.Redemption
         public virtual extern void Delete();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     [Guid("5EA85B48-80F1-4F93-BDC7-68C2BC3BE200")]
     public class RDOQuickStepActionFlagMessageClass : IRDOQuickStepActionFlagMessage, RDOQuickStepActionFlagMessage
@@ -224,7 +224,7 @@ namespace Interop.Redemption
 
     [Guid("86E20715-FE8E-4E6A-B6C3-96649932AE4A")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionForwardAsAttachmentClass : IRDOQuickStepActionForwardAsAttachment, RDOQuickStepActionForwardAsAttachment
     {
         [DispId(1610743821)]
@@ -233,7 +233,7 @@ namespace Interop.Redemption
     }
 
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [Guid("5CA60195-9B43-40ED-B770-9688BDB08507")]
     public class RDOQuickStepActionForwardClass : IRDOQuickStepActionForward, RDOQuickStepActionForward
     {
@@ -243,7 +243,7 @@ namespace Interop.Redemption
     }
 
     [Guid("C61BCE23-0959-4812-B5E3-C479590E19A8")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     public class RDOQuickStepActionIgnoreMessagesInThisConversationClass : IRDOQuickStepActionIgnoreMessagesInThisConversation, RDOQuickStepActionIgnoreMessagesInThisConversation
     {
@@ -253,7 +253,7 @@ namespace Interop.Redemption
     }
 
     [Guid("57833896-7096-45FF-919C-BC3D0C77846B")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     public class RDOQuickStepActionMarkAsReadClass : IRDOQuickStepActionMarkAsRead, RDOQuickStepActionMarkAsRead
     {
@@ -263,7 +263,7 @@ namespace Interop.Redemption
     }
 
     [Guid("371E2B3E-5644-4750-9F5B-8266B16283E9")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     public class RDOQuickStepActionMarkAsUnreadClass : IRDOQuickStepActionMarkAsUnread, RDOQuickStepActionMarkAsUnread
     {
@@ -274,7 +274,7 @@ namespace Interop.Redemption
         public virtual extern void Delete();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [Guid("5B9E0BE3-BD6A-448D-B1F6-4BD243EEDA50")]
     [ComImport]
     public class RDOQuickStepActionMarkCompleteClass : IRDOQuickStepActionMarkComplete, RDOQuickStepActionMarkComplete
@@ -286,7 +286,7 @@ namespace Interop.Redemption
 
     [Guid("4CD95EE3-41A1-4BBD-82C8-A7BAF2FF34CB")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionMoveToFolderClass : IRDOQuickStepActionMoveToFolder, RDOQuickStepActionMoveToFolder
     {
         [DispId(1610743821)]
@@ -295,7 +295,7 @@ namespace Interop.Redemption
     }
 
     [Guid("CF74807D-7A7E-4E5F-A204-32C3A3E9B42D")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     public class RDOQuickStepActionNewMeetingClass : IRDOQuickStepActionNewMeeting, RDOQuickStepActionNewMeeting
     {
@@ -305,7 +305,7 @@ namespace Interop.Redemption
     }
 
     [Guid("E3266D40-3664-44FA-8258-838551F4E5FC")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     public class RDOQuickStepActionNewMessageClass : IRDOQuickStepActionNewMessage, RDOQuickStepActionNewMessage
     {
@@ -314,7 +314,7 @@ namespace Interop.Redemption
         public virtual extern void Delete();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     [Guid("A092732F-142B-4E3D-B8BA-8A620ADDA9F9")]
     public class RDOQuickStepActionPermanentlyDeleteMessageClass : IRDOQuickStepActionPermanentlyDeleteMessage, RDOQuickStepActionPermanentlyDeleteMessage
@@ -326,7 +326,7 @@ namespace Interop.Redemption
 
     [ComImport]
     [Guid("24FA7557-59BE-46DE-B290-4A9455CA2813")]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionReplyAllClass : IRDOQuickStepActionReplyAll, RDOQuickStepActionReplyAll
     {
         [DispId(1610743821)]
@@ -334,7 +334,7 @@ namespace Interop.Redemption
         public virtual extern void Delete();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [Guid("35114C2B-389C-4762-ADA1-9FB9B8422F8A")]
     [ComImport]
     public class RDOQuickStepActionReplyClass : IRDOQuickStepActionReply, RDOQuickStepActionReply
@@ -346,7 +346,7 @@ namespace Interop.Redemption
 
     [Guid("CCF281F8-1545-4A9F-AB30-1F222EBCF814")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionReplyWithMeetingClass : IRDOQuickStepActionReplyWithMeeting, RDOQuickStepActionReplyWithMeeting
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -356,7 +356,7 @@ namespace Interop.Redemption
 
     [Guid("21097B4C-5589-42E8-9B8F-244DE64F2AC1")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepActionSetImportanceClass : IRDOQuickStepActionSetImportance, RDOQuickStepActionSetImportance
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -368,7 +368,7 @@ namespace Interop.Redemption
     /// Collection of actions inside one QuickStep. IEnumerable is backed by the COM enumerator, so
     /// foreach works directly on this wrapper.
     /// </summary>
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     [Guid("9EA33819-6E5D-47FF-978B-B90740FB15AE")]
     public class RDOQuickStepActionsClass : IRDOQuickStepActions, RDOQuickStepActions, IEnumerable
@@ -381,12 +381,12 @@ namespace Interop.Redemption
         [return: MarshalAs(UnmanagedType.Interface)]
         public virtual extern IRDOQuickStepAction Item([In] int Index);
         /// <summary>
-        /// DispId(-4) is DISPID_NEWENUM. TypeLibFunc((short) 64) is the hidden flag, so this member
-        /// stays out of browsers while still serving foreach. The custom marshaler wraps the
+        /// DispId(-4) is DISPID_NEWENUM. FHidden keeps this member out of browsers while it still
+        /// serves foreach. The custom marshaler wraps the
         /// returned IEnumVARIANT as a managed IEnumerator. Its assembly-qualified name must resolve
         /// at run time, or enumeration throws.
         /// </summary>
-        [TypeLibFunc((short) 64)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         [DispId(-4)]
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -416,7 +416,7 @@ namespace Interop.Redemption
     [Guid("4FD6CB21-DE1A-4511-A6CA-A60FAF89C8F2")]
     [DefaultMember("Name")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDOQuickStepClass : IRDOQuickStep, RDOQuickStep
     {
         /// <summary>
@@ -431,7 +431,7 @@ namespace Interop.Redemption
         public virtual extern void Save();
     }
 
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
     [Guid("3C460767-7941-42F2-B778-60C998430482")]
     public class RDOQuickStepsClass : IRDOQuickSteps, RDOQuickSteps, IEnumerable
@@ -455,7 +455,7 @@ namespace Interop.Redemption
         [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         [DispId(-4)]
-        [TypeLibFunc((short) 64)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern IEnumerator GetEnumerator();
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610743813)]
@@ -475,7 +475,7 @@ namespace Interop.Redemption
     /// </summary>
     [Guid("85DF5E8D-E157-49B0-ABCE-8783903BF44F")]
     [ComImport]
-    [ClassInterface((short) 0)]
+    [ClassInterface(ClassInterfaceType.None)]
     public class RDORecipientClass : IRDORecipient, RDORecipient
     {
         [DispId(110)]
