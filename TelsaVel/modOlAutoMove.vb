@@ -243,7 +243,7 @@ gleich:
 
             Select Case strMode
                 Case "Auto"
-                    Dim zRes As Boolean = False
+                    Dim blnFound As Boolean = False
                     strSenderName = LCase(objRDOMail.SenderName)
                     strSenderEmail = LCase(objRDOMail.SenderEmailAddress)
 
@@ -260,12 +260,12 @@ gleich:
                         ' InStr returns a position, or 0 when there is no match. The Or is
                         ' non-zero when either field contains the rule text.
                         If (InStr(strSenderName, strSender) Or InStr(strSenderEmail, strSender)) <> 0 Then
-                            zRes = True
+                            blnFound = True
                             WriteLOG("Match...", False, 0)
                             Exit For
                         End If
                     Next
-                    If zRes = True Then
+                    If blnFound = True Then
                         ' X still points at the matching rule because the loop was left with Exit
                         ' For.
                         With arrRecs(X)
