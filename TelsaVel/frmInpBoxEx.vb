@@ -7,12 +7,7 @@ Public Class frmInpBoxEx
     Public Sub New()
         InitializeComponent()
 
-        ' Die Symbole kommen vom System, so braucht die Form keine Binär-Ressourcen.
-        ilIcons.Images.Add("Question", SystemIcons.Question)
-        ilIcons.Images.Add("Info", SystemIcons.Information)
-        ilIcons.Images.Add("Exclamation", SystemIcons.Exclamation)
-        ilIcons.Images.Add("Critical", SystemIcons.Error)
-        picInfo.Image = New Bitmap(SystemIcons.Information.ToBitmap, 16, 16)
+        InitBoxIcons(ilIcons, picInfo)
         ' InpBoxEx sets the OK text, not this one.
         If CurrLang <> 0 Then btnCancel.Text = "Cancel"
     End Sub

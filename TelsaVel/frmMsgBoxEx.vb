@@ -8,12 +8,7 @@ Public Class frmMsgBoxEx
     Public Sub New()
         InitializeComponent()
 
-        ' Die Symbole kommen vom System, so braucht die Form keine Binär-Ressourcen.
-        ilIcons.Images.Add("Question", SystemIcons.Question)
-        ilIcons.Images.Add("Info", SystemIcons.Information)
-        ilIcons.Images.Add("Exclamation", SystemIcons.Exclamation)
-        ilIcons.Images.Add("Critical", SystemIcons.Error)
-        picInfo.Image = New Bitmap(SystemIcons.Information.ToBitmap, 16, 16)
+        InitBoxIcons(ilIcons, picInfo)
         ' MsgBoxEx sets the title only when one is passed.
         Me.Text = txtTitel
     End Sub

@@ -19,6 +19,18 @@ Public Module modMsgBoxExInpBoxEx
                                             ByVal XPos As Integer, ByVal YPos As Integer, ByVal TimeOutSeconds As Integer, ByVal ParentHandle As Object, _
                                             ByVal AlertMode As Boolean, ByVal NonModal As Boolean, ByVal NoDoEvents As Boolean) As Integer
 
+  ''' <summary>
+  ''' Fills the icon list that MsgBoxEx and InpBoxEx pick from by key, and the info picture. Die
+  ''' Symbole kommen vom System, so brauchen die Formen keine Binär-Ressourcen.
+  ''' </summary>
+  Friend Sub InitBoxIcons(ByVal il As ImageList, ByVal picInfo As PictureBox)
+    il.Images.Add("Question", SystemIcons.Question)
+    il.Images.Add("Info", SystemIcons.Information)
+    il.Images.Add("Exclamation", SystemIcons.Exclamation)
+    il.Images.Add("Critical", SystemIcons.Error)
+    picInfo.Image = New Bitmap(SystemIcons.Information.ToBitmap, 16, 16)
+  End Sub
+
   Public Function InpBoxEx(ByVal strPrompt As String, _
                            Optional ByVal strTitle As String = "Eingabe:", Optional ByVal strDefault As String = "", _
                            Optional ByVal intIcon As eIcons = eIcons.vbQuestion, Optional ByVal strOKText As String = "OK", _
